@@ -133,7 +133,7 @@ Partial Public Class StopPaymentRequest_IBL
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents uxChequeDate As Global.ASP.usercontrols_tssipldatepicker_ascx
+    Protected WithEvents uxChequeDate As Global.Pelravia.UserControls.PelraviaDatePicker
 
     '''<summary>
     '''uxlCheckPaidTo control.

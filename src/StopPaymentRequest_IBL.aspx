@@ -1,4 +1,4 @@
-<%@ Page Language="VB" MasterPageFile="~/HelpDesk.master" AutoEventWireup="false" CodeFile="StopPaymentRequest_IBL.aspx.vb" Inherits="StopPaymentRequest_IBL"
+<%@ Page Language="VB" MasterPageFile="~/HelpDesk.master" AutoEventWireup="false" CodeBehind="StopPaymentRequest_IBL.aspx.vb" Inherits="StopPaymentRequest_IBL"
     Title="Stop Payment Request" Theme="bank_theme1" %>
 
 <%@ Register Src="~/UserControls/PelraviaDatePicker.ascx" TagName="PelraviaDatePicker"

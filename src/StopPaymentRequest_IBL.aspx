@@ -14,7 +14,7 @@
             var row = rb.parentNode.parentNode;
             for (var i = 0; i < rbs.length; i++) {
                 if (rbs[i].type == "radio") {
-                    if (rbs[i].checked && rbs[i] != rb && rbs[i].parentNode.parentNode == row) {
+                    if (rbs[i].checked && rbs[i] != rb && rbs[i].parentNode.parentNode != row) {
                         rbs[i].checked = false;
                     }
                 }

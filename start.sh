@@ -2,6 +2,7 @@
 # Builds the site, starts fastcgi-mono-server4 and nginx on 127.0.0.1 and prints the page's URL. ./stop.sh ends them.
 set -e
 cd "$(dirname "$0")"
+./stop.sh
 dotnet build src/App.vbproj -nologo -v q
 mkdir -p run
 PATH="$PWD/host:$PATH" fastcgi-mono-server4 /applications=/:"$PWD/src" /socket=tcp:127.0.0.1:9085 > run/mono.log 2>&1 &

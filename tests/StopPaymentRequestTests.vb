@@ -116,7 +116,7 @@ Public Class StopPaymentRequestTests
         For Each n In {1, 2, 3, 4}
             Dim locked = n = 2 OrElse n = 4
             Assert.Equal(locked, b.Input(Browser.Row(n, "uxCheck", "grdRangeCheckBook")).Contains("disabled="))
-            Assert.Equal(locked, b.Input(Browser.Row(n, "uxCheck", "grdRangeCheckBook")).Contains("checked="))
+            Assert.Equal(locked, Checked(Browser.Row(n, "uxCheck", "grdRangeCheckBook")))
             Assert.Equal(If(locked, "lost leaf " & n, ""), Regex.Match(b.Input(Browser.Row(n, "uxRemarkRange", "grdRangeCheckBook")), "value=""([^""]*)""").Groups(1).Value)
         Next
         b.Fields(Browser.Row(3, "uxCheck", "grdRangeCheckBook")) = "on"

@@ -180,7 +180,7 @@ Partial Class StopPaymentRequest_IBL
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show("Stop Payment request could not be submitted. Please check the details and try again.")
         Finally
             proxyRequest = Nothing
         End Try

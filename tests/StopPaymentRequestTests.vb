@@ -86,6 +86,9 @@ Public Class StopPaymentRequestTests
         b.Click(Browser.Prefix & "uxStopSubmit")
         Assert.Equal({"Please Enter Cheque Number."}, b.Alerts())
         b.Fields(Browser.Prefix & "uxChequeNumber") = "100002"
+        b.Fields(Browser.Prefix & "uxChequeAmount") = "150.7.5"
+        b.Click(Browser.Prefix & "uxStopSubmit")
+        Assert.Equal({"Stop Payment request could not be submitted. Please check the details and try again."}, b.Alerts())
         b.Fields(Browser.Prefix & "uxChequeAmount") = "150.75"
         b.Click(Browser.Prefix & "uxStopSubmit")
         Assert.True(RequestId(b.Alerts().Single()) > 0)

@@ -64,7 +64,7 @@ Partial Class StopPaymentRequest_IBL
                     strstatus = Md.Tables(0).Rows(0)("value").ToString()
                 End If
 
-                If CDbl(strstatus) = 1 Then
+                If Val(strstatus) = 1 Then
                     result = proxyRequest.SaveStopPaymentRequest_IBL(SessionHelper.User.UserId, accountid, acctid, uxChequeNumber.Text.Trim, uxChequeDate.Text, uxPartyName.Text, CDbl(IIf(String.IsNullOrEmpty(uxChequeAmount.Text.Trim), "0", uxChequeAmount.Text.Trim)), uxRemarks.Text, "0", typeofAcc, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, typeofAcc)
                 Else
                     MessageBox.Show("Selected Account Number do not have Cheque Book facility")
@@ -163,7 +163,7 @@ Partial Class StopPaymentRequest_IBL
                     strstatus = Md.Tables(0).Rows(0)("value").ToString()
                 End If
 
-                If CDbl(strstatus) = 1 Then
+                If Val(strstatus) = 1 Then
                     result = proxyRequest.SaveStopPaymentRequest_IBL(SessionHelper.User.UserId, accountid, acctid, IIf(String.IsNullOrEmpty(uxChequeNumber.Text.Trim), "0", uxChequeNumber.Text.Trim), uxChequeDate.Text, uxPartyName.Text, CDbl(IIf(String.IsNullOrEmpty(uxChequeAmount.Text.Trim), "0", uxChequeAmount.Text.Trim)), uxRemarks.Text, uxChequebookNumber.Text.Trim, typeofAcc, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, typeofAcc)
                 Else
                     MessageBox.Show("Selected Account Number do not have Check Book facility")
@@ -182,6 +182,7 @@ Partial Class StopPaymentRequest_IBL
         Catch ex As Exception
             MessageBox.Show("Stop Payment request could not be submitted. Please check the details and try again.")
         Finally
+            proxyRequest.Close()
             proxyRequest = Nothing
         End Try
 
@@ -287,6 +288,7 @@ Partial Class StopPaymentRequest_IBL
             End If
         Next
         ds = proxyWsRequest.GetRangeCheckbook_IBL(Me.ViewState("AccountId"), accountid)
+        proxyWsRequest.Close()
         If ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
             grdRangeCheckBook.Visible = True
             grdRangeCheckBook.DataSource = ds.Tables(0)
@@ -317,14 +319,19 @@ Partial Class StopPaymentRequest_IBL
                 uxfullCheckBook.Checked = False
             End If
         Catch ex As Exception
-
+            MessageBox.Show("Accounts could not be loaded. Please try again later.")
         End Try
+    End Sub
+
+    Protected Sub Page_Unload(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Unload
+        If proxyRequest IsNot Nothing Then proxyRequest.Close()
     End Sub
     Sub BindAccountGrid()
 
         Dim proxyAuthentication As New MelleLio.WsHelpDesk.Proxy.AuthenticationClient
         Dim dtsAccounts As DataSet
         dtsAccounts = proxyAuthentication.GetHdAccountsAndMenus(SessionHelper.User.UserId, Session("ParentLoginId"))
+        proxyAuthentication.Close()
         uxstoppaymentGrid.DataSource = dtsAccounts.Tables("Account")
         uxstoppaymentGrid.DataBind()
 
@@ -365,6 +372,7 @@ Partial Class StopPaymentRequest_IBL
                     Dim disproxyWsRequest As New MelleLio.WsHelpDesk.Proxy.RequestClient
                     Dim disds As DataSet
                     disds = disproxyWsRequest.GetRangeCheckbook_IBL(accthidden.Value, accountid)
+                    disproxyWsRequest.Close()
 
                     If disds.Tables.Count > 0 AndAlso disds.Tables(0).Rows.Count > 0 Then
                         grdRangeCheckBook.Visible = True

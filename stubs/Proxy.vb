@@ -39,6 +39,9 @@ Namespace MelleLio.WsHelpDesk.Proxy
         Public Function GetHdAccountsAndMenus(userId As Integer, parentLoginId As Integer) As DataSet
             Return Find("Account", Function(r) CInt(r("UserId")) = userId)
         End Function
+
+        Public Sub Close()
+        End Sub
     End Class
 
     Public Class ClientClient
@@ -51,6 +54,9 @@ Namespace MelleLio.WsHelpDesk.Proxy
     End Class
 
     Public Class RequestClient
+        Public Sub Close()
+        End Sub
+
         ' One row whose "value" is 1 where the account has a cheque book, else 0.
         Public Function CheckChequeBookExistorNot(accountId As Integer, orgElementId As Integer) As DataSet
             Dim result As New DataSet

@@ -46,8 +46,8 @@ Partial Class StopPaymentRequest_IBL
                     Dim aselectedrdo As RadioButton = TryCast(rows.Cells(0).FindControl("uxselectrdo"), RadioButton)
                     Dim hiddenacct As HiddenField = TryCast(rows.Cells(0).FindControl("hidgridaccountId"), HiddenField)
                     If aselectedrdo.Checked Then
-                        acctid = hiddenacct.Value.ToString()
-                        accthidden = TryCast(rows.Cells(0).FindControl("hidgridaccountId"), HiddenField)
+                        acctid = hiddenacct.Value
+                        accthidden = hiddenacct
                     End If
                 Next
                 Dim accountid As Integer
@@ -55,7 +55,7 @@ Partial Class StopPaymentRequest_IBL
                 For rwCnt = 0 To uxstoppaymentGrid.Rows.Count - 1
                     Dim aselectedRadio As RadioButton = CType(Me.uxstoppaymentGrid.Rows(rwCnt).Cells(0).FindControl("uxselectrdo"), RadioButton)
                     If (aselectedRadio.Checked) Then
-                        accountid = Convert.ToInt64(Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId")))
+                        accountid = Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId"))
                     End If
                 Next
 
@@ -87,7 +87,7 @@ Partial Class StopPaymentRequest_IBL
                     Dim txtremarks = TryCast(row.Cells(0).FindControl("uxRemarkRange"), TextBox)
                     Dim hiddenCheckPrintId = TryCast(row.Cells(0).FindControl("hdnCheckPrintId"), HiddenField)
                     If chkChequeNumber.Checked Then
-                        If (txtremarks.Enabled.Equals(True)) Then
+                        If txtremarks.Enabled Then
                             strCheckPrintDetailIds += row.Cells(1).Text + "$"
                             strCheckNumberMICR += row.Cells(2).Text + "$"
                             strChequeNumbers += row.Cells(3).Text + "$"
@@ -95,12 +95,7 @@ Partial Class StopPaymentRequest_IBL
                             strRemarks += txtremarks.Text.Trim + "$"
                             strChequeAmounts += hiddenCheckPrintId.Value.Trim + "$"
 
-                        Else
-
                         End If
-
-                    Else
-
                     End If
 
                 Next
@@ -115,7 +110,7 @@ Partial Class StopPaymentRequest_IBL
                     Dim aselectedrdo As RadioButton = TryCast(rows.Cells(0).FindControl("uxselectrdo"), RadioButton)
                     Dim hiddenacct As HiddenField = TryCast(rows.Cells(0).FindControl("hidgridaccountId"), HiddenField)
                     If aselectedrdo.Checked Then
-                        acctid = hiddenacct.Value.ToString()
+                        acctid = hiddenacct.Value
                     End If
                 Next
 
@@ -124,10 +119,10 @@ Partial Class StopPaymentRequest_IBL
                 For rwCnt = 0 To uxstoppaymentGrid.Rows.Count - 1
                     Dim aselectedRadio As RadioButton = CType(Me.uxstoppaymentGrid.Rows(rwCnt).Cells(0).FindControl("uxselectrdo"), RadioButton)
                     If (aselectedRadio.Checked) Then
-                        accountid = Convert.ToInt64(Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId")))
+                        accountid = Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId"))
                     End If
                 Next
-                result = proxyRequest.SaveStopPaymentRequest_IBL(SessionHelper.User.UserId, accountid, acctid, IIf(String.IsNullOrEmpty(uxChequeNumber.Text.Trim), "0", uxChequeNumber.Text.Trim), uxChequeDate.Text, uxPartyName.Text, CDbl(IIf(String.IsNullOrEmpty(uxChequeAmount.Text.Trim), "0", uxChequeAmount.Text.Trim)), uxRemarks.Text, "0", typeofAcc, strCheckPrintDetailIds.ToString(), strChequeNumbers.ToString(), strChequeDates.ToString(), strRemarks.ToString(), strCheckNumberMICR.ToString(), strChequeAmounts.ToString(), typeofAcc)
+                result = proxyRequest.SaveStopPaymentRequest_IBL(SessionHelper.User.UserId, accountid, acctid, IIf(String.IsNullOrEmpty(uxChequeNumber.Text.Trim), "0", uxChequeNumber.Text.Trim), uxChequeDate.Text, uxPartyName.Text, CDbl(IIf(String.IsNullOrEmpty(uxChequeAmount.Text.Trim), "0", uxChequeAmount.Text.Trim)), uxRemarks.Text, "0", typeofAcc, strCheckPrintDetailIds, strChequeNumbers, strChequeDates, strRemarks, strCheckNumberMICR, strChequeAmounts, typeofAcc)
 
 
             ElseIf uxfullCheckBook.Checked Then
@@ -145,8 +140,8 @@ Partial Class StopPaymentRequest_IBL
                     Dim aselectedrdo As RadioButton = TryCast(rows.Cells(0).FindControl("uxselectrdo"), RadioButton)
                     Dim hiddenacct As HiddenField = TryCast(rows.Cells(0).FindControl("hidgridaccountId"), HiddenField)
                     If aselectedrdo.Checked Then
-                        acctid = hiddenacct.Value.ToString()
-                        accthidden = TryCast(rows.Cells(0).FindControl("hidgridaccountId"), HiddenField)
+                        acctid = hiddenacct.Value
+                        accthidden = hiddenacct
                     End If
                 Next
                 Dim accountid As Integer
@@ -154,7 +149,7 @@ Partial Class StopPaymentRequest_IBL
                 For rwCnt = 0 To uxstoppaymentGrid.Rows.Count - 1
                     Dim aselectedRadio As RadioButton = CType(Me.uxstoppaymentGrid.Rows(rwCnt).Cells(0).FindControl("uxselectrdo"), RadioButton)
                     If (aselectedRadio.Checked) Then
-                        accountid = Convert.ToInt64(Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId")))
+                        accountid = Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId"))
                     End If
                 Next
 
@@ -173,7 +168,7 @@ Partial Class StopPaymentRequest_IBL
             End If
 
             If (result > 0) Then
-                MessageBox.Show(String.Format("Stop Payment request submitted successfully and your Request ID is [ {0} ]", result.ToString))
+                MessageBox.Show(String.Format("Stop Payment request submitted successfully and your Request ID is [ {0} ]", result))
                 ClearRequest()
             Else
                 MessageBox.Show("Request already submitted.")
@@ -214,20 +209,16 @@ Partial Class StopPaymentRequest_IBL
     Protected Sub uxfullCheckBook_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles uxfullCheckBook.CheckedChanged
         uxlCheckPaidTo.Visible = False
         uxlChequeAmount.Visible = False
-        uxlRemarks.Visible = False
         uxPartyName.Visible = False
         uxChequeAmount.Visible = False
         uxRemarks.Visible = True
         fldrangecheck.Visible = False
 
-        ucltrChequeNumber.Visible = True
-        uxltrCompulsaryMark.Visible = True
         ldgrange.Visible = False
         uxChequeNumber.Visible = False
         ltrChequebook.Visible = True
         lblchequeComp.Visible = True
         uxChequebookNumber.Visible = True
-        uxChequeNumber.Visible = False
 
 
         ucltrChequeNumber.Visible = False
@@ -276,7 +267,7 @@ Partial Class StopPaymentRequest_IBL
             Dim aselectedrdo As RadioButton = TryCast(rows.Cells(0).FindControl("uxselectrdo"), RadioButton)
             accthidden = TryCast(rows.Cells(0).FindControl("hidgridaccountId"), HiddenField)
             If aselectedrdo.Checked Then
-                acctid = accthidden.Value.ToString()
+                acctid = accthidden.Value
             End If
         Next
         Dim accountid As Integer
@@ -284,7 +275,7 @@ Partial Class StopPaymentRequest_IBL
         For rwCnt = 0 To uxstoppaymentGrid.Rows.Count - 1
             Dim aselectedRadio As RadioButton = CType(Me.uxstoppaymentGrid.Rows(rwCnt).Cells(0).FindControl("uxselectrdo"), RadioButton)
             If (aselectedRadio.Checked) Then
-                accountid = Convert.ToInt64(Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId")))
+                accountid = Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId"))
             End If
         Next
         ds = proxyWsRequest.GetRangeCheckbook_IBL(Me.ViewState("AccountId"), accountid)
@@ -342,17 +333,17 @@ Partial Class StopPaymentRequest_IBL
 
     End Sub
     Public Sub Gridselectindex()
-        Dim ds As New DataSet
+        Dim ds As DataSet
         Dim row As Integer
 
         For row = 0 To uxstoppaymentGrid.Rows.Count - 1
             Dim rdo As RadioButton = CType(Me.uxstoppaymentGrid.Rows(row).Cells(0).FindControl("uxselectrdo"), RadioButton)
 
             Dim accthidden As HiddenField = CType(Me.uxstoppaymentGrid.Rows(row).Cells(0).FindControl("hidgridaccountId"), HiddenField)
-            Dim accountid As Integer = Convert.ToInt64(Convert.ToInt32(uxstoppaymentGrid.DataKeys(row)("OrgElementId")))
+            Dim accountid As Integer = Convert.ToInt32(uxstoppaymentGrid.DataKeys(row)("OrgElementId"))
             If rdo.Checked Then
 
-                ViewState("AccountId") = TryCast(uxstoppaymentGrid.Rows(row).Cells(0).FindControl("hidgridaccountId"), HiddenField).Value()
+                ViewState("AccountId") = accthidden.Value
                 Session.Add("accountId", CInt(accthidden.Value))
                 Dim proxyWsClient1 As New MelleLio.WsHelpDesk.Proxy.ClientClient
                 ds = proxyWsClient1.GetAccountDetails(accountid, accthidden.Value)
@@ -368,7 +359,7 @@ Partial Class StopPaymentRequest_IBL
 
                     End If
                 Next
-                If uxRangeCheckBook.Checked.Equals(True) Then
+                If uxRangeCheckBook.Checked Then
                     Dim disproxyWsRequest As New MelleLio.WsHelpDesk.Proxy.RequestClient
                     Dim disds As DataSet
                     disds = disproxyWsRequest.GetRangeCheckbook_IBL(accthidden.Value, accountid)

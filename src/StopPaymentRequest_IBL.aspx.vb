@@ -31,41 +31,41 @@ Partial Class StopPaymentRequest_IBL
             Dim result As Integer
 
             '1=single,2=range,3=full
-            Dim typeofAcc As Integer = 0
+            Dim requestType As Integer = 0
             If uxSingleCheckNo.Checked = True Then
-                typeofAcc = 1
+                requestType = 1
 
                 If String.IsNullOrEmpty(uxChequeNumber.Text.Trim) = True Then
                     MessageBox.Show("Please Enter Cheque Number.")
                     Exit Sub
                 End If
 
-                Dim acctid As String = String.Empty
+                Dim accountId As String = String.Empty
                 Dim accthidden As HiddenField = Nothing
                 For Each rows As GridViewRow In uxstoppaymentGrid.Rows
                     Dim aselectedrdo As RadioButton = TryCast(rows.Cells(0).FindControl("uxselectrdo"), RadioButton)
                     Dim hiddenacct As HiddenField = TryCast(rows.Cells(0).FindControl("hidgridaccountId"), HiddenField)
                     If aselectedrdo.Checked Then
-                        acctid = hiddenacct.Value
+                        accountId = hiddenacct.Value
                         accthidden = hiddenacct
                     End If
                 Next
-                Dim accountid As Integer
+                Dim orgElementId As Integer
                 Dim rwCnt As Integer
                 For rwCnt = 0 To uxstoppaymentGrid.Rows.Count - 1
                     Dim aselectedRadio As RadioButton = CType(Me.uxstoppaymentGrid.Rows(rwCnt).Cells(0).FindControl("uxselectrdo"), RadioButton)
                     If (aselectedRadio.Checked) Then
-                        accountid = Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId"))
+                        orgElementId = Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId"))
                     End If
                 Next
 
-                Dim Md As DataSet = proxyRequest.CheckChequeBookExistorNot(accthidden.Value, accountid)
-                If Md.Tables.Count > 0 AndAlso Md.Tables(0).Rows.Count > 0 Then
-                    strstatus = Md.Tables(0).Rows(0)("value").ToString()
+                Dim chequeBookStatus As DataSet = proxyRequest.CheckChequeBookExistorNot(accthidden.Value, orgElementId)
+                If chequeBookStatus.Tables.Count > 0 AndAlso chequeBookStatus.Tables(0).Rows.Count > 0 Then
+                    strstatus = chequeBookStatus.Tables(0).Rows(0)("value").ToString()
                 End If
 
                 If Val(strstatus) = 1 Then
-                    result = proxyRequest.SaveStopPaymentRequest_IBL(SessionHelper.User.UserId, accountid, acctid, uxChequeNumber.Text.Trim, uxChequeDate.Text, uxPartyName.Text, CDbl(IIf(String.IsNullOrEmpty(uxChequeAmount.Text.Trim), "0", uxChequeAmount.Text.Trim)), uxRemarks.Text, "0", typeofAcc, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, typeofAcc)
+                    result = proxyRequest.SaveStopPaymentRequest_IBL(SessionHelper.User.UserId, orgElementId, accountId, uxChequeNumber.Text.Trim, uxChequeDate.Text, uxPartyName.Text, CDbl(IIf(String.IsNullOrEmpty(uxChequeAmount.Text.Trim), "0", uxChequeAmount.Text.Trim)), uxRemarks.Text, "0", requestType, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, requestType)
                 Else
                     MessageBox.Show("Selected Account Number do not have Cheque Book facility")
                     ClearRequest()
@@ -74,13 +74,13 @@ Partial Class StopPaymentRequest_IBL
 
             ElseIf uxRangeCheckBook.Checked Then
 
-                typeofAcc = 2
-                Dim strCheckPrintDetailIds As String = String.Empty
+                requestType = 2
+                Dim strChequeBookNumbers As String = String.Empty
                 Dim strRemarks As String = String.Empty
-                Dim strChequeNumbers As String = String.Empty
-                Dim strChequeAmounts As String = String.Empty
-                Dim strChequeDates As String = String.Empty
-                Dim strCheckNumberMICR As String = String.Empty
+                Dim strFromNumbers As String = String.Empty
+                Dim strChequeBookDetailIds As String = String.Empty
+                Dim strToNumbers As String = String.Empty
+                Dim strLeafNumbers As String = String.Empty
 
                 For Each row As GridViewRow In grdRangeCheckBook.Rows
                     Dim chkChequeNumber = TryCast(row.Cells(0).FindControl("uxCheck"), CheckBox)
@@ -88,45 +88,45 @@ Partial Class StopPaymentRequest_IBL
                     Dim hiddenCheckPrintId = TryCast(row.Cells(0).FindControl("hdnCheckPrintId"), HiddenField)
                     If chkChequeNumber.Checked Then
                         If txtremarks.Enabled Then
-                            strCheckPrintDetailIds += row.Cells(1).Text + "$"
-                            strCheckNumberMICR += row.Cells(2).Text + "$"
-                            strChequeNumbers += row.Cells(3).Text + "$"
-                            strChequeDates += row.Cells(4).Text + "$"
+                            strChequeBookNumbers += row.Cells(1).Text + "$"
+                            strLeafNumbers += row.Cells(2).Text + "$"
+                            strFromNumbers += row.Cells(3).Text + "$"
+                            strToNumbers += row.Cells(4).Text + "$"
                             strRemarks += txtremarks.Text.Trim + "$"
-                            strChequeAmounts += hiddenCheckPrintId.Value.Trim + "$"
+                            strChequeBookDetailIds += hiddenCheckPrintId.Value.Trim + "$"
 
                         End If
                     End If
 
                 Next
 
-                If String.IsNullOrEmpty(strCheckPrintDetailIds) = True Then
+                If String.IsNullOrEmpty(strChequeBookNumbers) = True Then
                     MessageBox.Show("Please Check The Record")
                     Exit Sub
                 End If
 
-                Dim acctid As String = String.Empty
+                Dim accountId As String = String.Empty
                 For Each rows As GridViewRow In uxstoppaymentGrid.Rows
                     Dim aselectedrdo As RadioButton = TryCast(rows.Cells(0).FindControl("uxselectrdo"), RadioButton)
                     Dim hiddenacct As HiddenField = TryCast(rows.Cells(0).FindControl("hidgridaccountId"), HiddenField)
                     If aselectedrdo.Checked Then
-                        acctid = hiddenacct.Value
+                        accountId = hiddenacct.Value
                     End If
                 Next
 
-                Dim accountid As Integer
+                Dim orgElementId As Integer
                 Dim rwCnt As Integer
                 For rwCnt = 0 To uxstoppaymentGrid.Rows.Count - 1
                     Dim aselectedRadio As RadioButton = CType(Me.uxstoppaymentGrid.Rows(rwCnt).Cells(0).FindControl("uxselectrdo"), RadioButton)
                     If (aselectedRadio.Checked) Then
-                        accountid = Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId"))
+                        orgElementId = Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId"))
                     End If
                 Next
-                result = proxyRequest.SaveStopPaymentRequest_IBL(SessionHelper.User.UserId, accountid, acctid, IIf(String.IsNullOrEmpty(uxChequeNumber.Text.Trim), "0", uxChequeNumber.Text.Trim), uxChequeDate.Text, uxPartyName.Text, CDbl(IIf(String.IsNullOrEmpty(uxChequeAmount.Text.Trim), "0", uxChequeAmount.Text.Trim)), uxRemarks.Text, "0", typeofAcc, strCheckPrintDetailIds, strChequeNumbers, strChequeDates, strRemarks, strCheckNumberMICR, strChequeAmounts, typeofAcc)
+                result = proxyRequest.SaveStopPaymentRequest_IBL(SessionHelper.User.UserId, orgElementId, accountId, IIf(String.IsNullOrEmpty(uxChequeNumber.Text.Trim), "0", uxChequeNumber.Text.Trim), uxChequeDate.Text, uxPartyName.Text, CDbl(IIf(String.IsNullOrEmpty(uxChequeAmount.Text.Trim), "0", uxChequeAmount.Text.Trim)), uxRemarks.Text, "0", requestType, strChequeBookNumbers, strFromNumbers, strToNumbers, strRemarks, strLeafNumbers, strChequeBookDetailIds, requestType)
 
 
             ElseIf uxfullCheckBook.Checked Then
-                typeofAcc = 3
+                requestType = 3
 
 
                 If String.IsNullOrEmpty(uxChequebookNumber.Text.Trim) = True Then
@@ -134,32 +134,32 @@ Partial Class StopPaymentRequest_IBL
                     Exit Sub
                 End If
 
-                Dim acctid As String = String.Empty
+                Dim accountId As String = String.Empty
                 Dim accthidden As HiddenField = Nothing
                 For Each rows As GridViewRow In uxstoppaymentGrid.Rows
                     Dim aselectedrdo As RadioButton = TryCast(rows.Cells(0).FindControl("uxselectrdo"), RadioButton)
                     Dim hiddenacct As HiddenField = TryCast(rows.Cells(0).FindControl("hidgridaccountId"), HiddenField)
                     If aselectedrdo.Checked Then
-                        acctid = hiddenacct.Value
+                        accountId = hiddenacct.Value
                         accthidden = hiddenacct
                     End If
                 Next
-                Dim accountid As Integer
+                Dim orgElementId As Integer
                 Dim rwCnt As Integer
                 For rwCnt = 0 To uxstoppaymentGrid.Rows.Count - 1
                     Dim aselectedRadio As RadioButton = CType(Me.uxstoppaymentGrid.Rows(rwCnt).Cells(0).FindControl("uxselectrdo"), RadioButton)
                     If (aselectedRadio.Checked) Then
-                        accountid = Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId"))
+                        orgElementId = Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId"))
                     End If
                 Next
 
-                Dim Md As DataSet = proxyRequest.CheckChequeBookExistorNot(accthidden.Value, accountid)
-                If Md.Tables.Count > 0 AndAlso Md.Tables(0).Rows.Count > 0 Then
-                    strstatus = Md.Tables(0).Rows(0)("value").ToString()
+                Dim chequeBookStatus As DataSet = proxyRequest.CheckChequeBookExistorNot(accthidden.Value, orgElementId)
+                If chequeBookStatus.Tables.Count > 0 AndAlso chequeBookStatus.Tables(0).Rows.Count > 0 Then
+                    strstatus = chequeBookStatus.Tables(0).Rows(0)("value").ToString()
                 End If
 
                 If Val(strstatus) = 1 Then
-                    result = proxyRequest.SaveStopPaymentRequest_IBL(SessionHelper.User.UserId, accountid, acctid, IIf(String.IsNullOrEmpty(uxChequeNumber.Text.Trim), "0", uxChequeNumber.Text.Trim), uxChequeDate.Text, uxPartyName.Text, CDbl(IIf(String.IsNullOrEmpty(uxChequeAmount.Text.Trim), "0", uxChequeAmount.Text.Trim)), uxRemarks.Text, uxChequebookNumber.Text.Trim, typeofAcc, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, typeofAcc)
+                    result = proxyRequest.SaveStopPaymentRequest_IBL(SessionHelper.User.UserId, orgElementId, accountId, IIf(String.IsNullOrEmpty(uxChequeNumber.Text.Trim), "0", uxChequeNumber.Text.Trim), uxChequeDate.Text, uxPartyName.Text, CDbl(IIf(String.IsNullOrEmpty(uxChequeAmount.Text.Trim), "0", uxChequeAmount.Text.Trim)), uxRemarks.Text, uxChequebookNumber.Text.Trim, requestType, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, requestType)
                 Else
                     MessageBox.Show("Selected Account Number do not have Check Book facility")
                     ClearRequest()
@@ -191,8 +191,8 @@ Partial Class StopPaymentRequest_IBL
             Dim CheckPrintDetailId As HiddenField
             Dim txtremarks = TryCast(e.Row.Cells(0).FindControl("uxRemarkRange"), TextBox)
             CheckPrintDetailId = TryCast(e.Row.Cells(0).FindControl("hdnCheckPrintId"), HiddenField)
-            Dim acctdetailId = CheckPrintDetailId.Value.Trim
-            Dim ds As DataSet = proxyRequest.GetCheckDetailID(acctdetailId)
+            Dim chequeBookDetailId = CheckPrintDetailId.Value.Trim
+            Dim ds As DataSet = proxyRequest.GetCheckDetailID(chequeBookDetailId)
             If ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
                 chkChequeNumber.Checked = True
                 chkChequeNumber.ToolTip = "Request Already Submitted"
@@ -261,24 +261,24 @@ Partial Class StopPaymentRequest_IBL
         uxChequeAmount.Visible = False
         uxRemarks.Visible = False
         fldrangecheck.Visible = True
-        Dim acctid As String = String.Empty
+        Dim accountId As String = String.Empty
         Dim accthidden As HiddenField = Nothing
         For Each rows As GridViewRow In uxstoppaymentGrid.Rows
             Dim aselectedrdo As RadioButton = TryCast(rows.Cells(0).FindControl("uxselectrdo"), RadioButton)
             accthidden = TryCast(rows.Cells(0).FindControl("hidgridaccountId"), HiddenField)
             If aselectedrdo.Checked Then
-                acctid = accthidden.Value
+                accountId = accthidden.Value
             End If
         Next
-        Dim accountid As Integer
+        Dim orgElementId As Integer
         Dim rwCnt As Integer
         For rwCnt = 0 To uxstoppaymentGrid.Rows.Count - 1
             Dim aselectedRadio As RadioButton = CType(Me.uxstoppaymentGrid.Rows(rwCnt).Cells(0).FindControl("uxselectrdo"), RadioButton)
             If (aselectedRadio.Checked) Then
-                accountid = Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId"))
+                orgElementId = Convert.ToInt32(uxstoppaymentGrid.DataKeys(rwCnt)("OrgElementId"))
             End If
         Next
-        ds = proxyWsRequest.GetRangeCheckbook_IBL(Me.ViewState("AccountId"), accountid)
+        ds = proxyWsRequest.GetRangeCheckbook_IBL(Me.ViewState("AccountId"), orgElementId)
         proxyWsRequest.Close()
         If ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
             grdRangeCheckBook.Visible = True
@@ -340,14 +340,14 @@ Partial Class StopPaymentRequest_IBL
             Dim rdo As RadioButton = CType(Me.uxstoppaymentGrid.Rows(row).Cells(0).FindControl("uxselectrdo"), RadioButton)
 
             Dim accthidden As HiddenField = CType(Me.uxstoppaymentGrid.Rows(row).Cells(0).FindControl("hidgridaccountId"), HiddenField)
-            Dim accountid As Integer = Convert.ToInt32(uxstoppaymentGrid.DataKeys(row)("OrgElementId"))
+            Dim orgElementId As Integer = Convert.ToInt32(uxstoppaymentGrid.DataKeys(row)("OrgElementId"))
             If rdo.Checked Then
 
                 ViewState("AccountId") = accthidden.Value
                 Session.Add("accountId", CInt(accthidden.Value))
-                Dim proxyWsClient1 As New MelleLio.WsHelpDesk.Proxy.ClientClient
-                ds = proxyWsClient1.GetAccountDetails(accountid, accthidden.Value)
-                proxyWsClient1.Close()
+                Dim proxyWsClient As New MelleLio.WsHelpDesk.Proxy.ClientClient
+                ds = proxyWsClient.GetAccountDetails(orgElementId, accthidden.Value)
+                proxyWsClient.Close()
                 Dim acctNumberDisplaysession As DataSet = Session("HelpDesk_AccountList")
 
                 Dim dr As DataRow
@@ -360,14 +360,14 @@ Partial Class StopPaymentRequest_IBL
                     End If
                 Next
                 If uxRangeCheckBook.Checked Then
-                    Dim disproxyWsRequest As New MelleLio.WsHelpDesk.Proxy.RequestClient
-                    Dim disds As DataSet
-                    disds = disproxyWsRequest.GetRangeCheckbook_IBL(accthidden.Value, accountid)
-                    disproxyWsRequest.Close()
+                    Dim proxyWsRequest As New MelleLio.WsHelpDesk.Proxy.RequestClient
+                    Dim dsRange As DataSet
+                    dsRange = proxyWsRequest.GetRangeCheckbook_IBL(accthidden.Value, orgElementId)
+                    proxyWsRequest.Close()
 
-                    If disds.Tables.Count > 0 AndAlso disds.Tables(0).Rows.Count > 0 Then
+                    If dsRange.Tables.Count > 0 AndAlso dsRange.Tables(0).Rows.Count > 0 Then
                         grdRangeCheckBook.Visible = True
-                        grdRangeCheckBook.DataSource = disds.Tables(0)
+                        grdRangeCheckBook.DataSource = dsRange.Tables(0)
                         grdRangeCheckBook.DataBind()
                     Else
                         MessageBox.Show("Record Not Found")
